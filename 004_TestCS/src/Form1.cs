@@ -115,7 +115,7 @@ namespace TestCS
 		/// </summary>
 		private void telNumCtrl1_Validated(object sender, System.EventArgs e) {
 			try {
-				statusBar1.Text = this.telNumCtrl1.TelNo;
+				statusBar1.Text = this.telNumCtrl1.TelNumber;
 			}
 			catch( TelCtrlCS.TelEmergException) {
 				MessageBox.Show(this, "緊急電話番号は入力できません。");
