@@ -20,7 +20,7 @@ End Sub
         Dim i As Integer
         For i = 0 To length - 1
             '0~9̐łȂ
-            If Not Char.IsDigit(text, i) Then
+            If text.Chars(i) < "0"c Or text.Chars(i) > "9"c Then
                 Dim msg As String = "Bad char:" + text.Substring(i, 1)
                 Throw New TelNotNumException(msg)
             End If

@@ -82,6 +82,7 @@ Public NotInheritable Class FormTests
     <InlineData(1, "81", "", Nothing)>
     <InlineData(2, "", "局番は1～4桁です。", Nothing)>
     <InlineData(3, "567", "番号は4桁です。", Nothing)>
+    <InlineData(2, "１２３４", "0-9の数字を入力してください。", Nothing)>
     Public Sub EachBoxKeepsItsRule(ByVal n As Integer, ByVal text As String, ByVal errorText As String, ByVal message As String)
         If n > 1 Then Assert.True(Leave(1, "03"))
         If n > 2 Then Assert.True(Leave(2, "1234"))

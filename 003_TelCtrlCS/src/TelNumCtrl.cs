@@ -183,7 +183,7 @@ namespace TelCtrlCS
 
 			for(int i = 0; i < text.Length; i++)
 			{
-				if(!Char.IsDigit(text, i))
+				if(text[i] < '0' || text[i] > '9')
 				{
 					// The message carries the rest of the text from the bad character on; the
 					// handler cuts this prefix back off, so the two strings must stay identical.

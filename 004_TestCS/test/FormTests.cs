@@ -80,6 +80,7 @@ namespace TestCS.Tests
 		[InlineData(1, "81", "", null)]
 		[InlineData(2, "", "局番は1～4桁です。", null)]
 		[InlineData(3, "567", "番号は4桁です。", null)]
+		[InlineData(2, "１２３４", "0-9の数字を入力してください。", null)]
 		public void EachBoxKeepsItsRule(int n, string text, string error, string message)
 		{
 			if (n > 1) Assert.True(Leave(1, "03"));
