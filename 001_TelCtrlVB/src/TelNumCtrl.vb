@@ -31,8 +31,6 @@ End Sub
             System.ComponentModel.CancelEventArgs) Handles txtBox1.Validating, _
             txtBox2.Validating, txtBox3.Validating
 
-        Dim bSw As Boolean = True
-
         Dim tBox As TextBox
         Dim text As String
 
@@ -81,10 +79,10 @@ End Sub
 
         If sender.Equals(txtBox3) Then
             'txtBox3̓͒`FD
-            If text.EndsWith("110") = bSw Or text.EndsWith("119") = bSw Then
+            If text.EndsWith("110") Or text.EndsWith("119") Then
                 ' Emergency suffixes are rejected only while OmitEmergency is True; "0110" is
                 ' caught because it ends in "110".
-                If bOmitEmergency = bSw Then
+                If bOmitEmergency Then
                     MessageBox.Show("緊急電話番号は入力できません。")
                     'tHCXNɗvȂ悤
                     e.Cancel = True
